@@ -109,5 +109,25 @@ Public Class FileChooser
             dgTitle = Value
         End Set
     End Property
+
+    Public Property Filter() As String
+        Get
+            Return ofdChoosenFile.Filter
+        End Get
+        Set(ByVal Value As String)
+            ofdChoosenFile.Filter = Value
+        End Set
+    End Property
+
+    Private fileDescription As String
+
+    Public Property Description() As String
+        Get
+            Return fileDescription
+        End Get
+        Set(ByVal Value As String)
+            fileDescription = Value
+        End Set
+    End Property
 #End Region
 End Class

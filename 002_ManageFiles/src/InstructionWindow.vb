@@ -45,7 +45,7 @@ Partial Public Class InstructionWindow
     Private Sub lnkEOF_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkEOF.LinkClicked
         ' Truncation keeps the value within EOF. For example, 1000000 bytes shown in KB gives
         ' "976.56".
-        tbEndSize.Text = doFix(CStr(EOF / CurrType))
+        tbEndSize.Text = doFix((EOF / CurrType).ToString("F10"))
     End Sub
 
     Private Sub rbBytes_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbBytes.CheckedChanged
@@ -70,10 +70,14 @@ Partial Public Class InstructionWindow
 
     Private Sub CurrType_Change(ByVal newType As Long)
         Try
-            ' Rescales from the old unit (CurrType) to the new one and truncates. For example,
-            ' 2048 bytes becomes 2048 / 1024 * 1 = "2.00" when switching to KB.
-            tbStartSize.Text = doFix(CStr(Double.Parse(doFix(tbStartSize.Text)) / newType * CurrType))
-            tbEndSize.Text = doFix(CStr(Double.Parse(doFix(tbEndSize.Text)) / newType * CurrType))
+            ' Rescales from the old unit (CurrType) to the new one and truncates in the new unit.
+            ' For example, 2048 bytes becomes 2048 / 1024 * 1 = "2.00" when switching to KB, and
+            ' 25000 bytes becomes "24.41". Fixed-point text keeps small values out of exponent form.
+            Dim startSize As Double = Double.Parse(doFix(tbStartSize.Text)) / newType * CurrType
+            Dim endSize As Double = Double.Parse(doFix(tbEndSize.Text)) / newType * CurrType
+            CurrType = newType
+            tbStartSize.Text = doFix(startSize.ToString("F10"))
+            tbEndSize.Text = doFix(endSize.ToString("F10"))
         Catch ex As Exception
             ' Shown only once the form is visible.
             If Me.Visible Then MsgBox("A Number is invalid." & ex.Message)

@@ -67,6 +67,7 @@ Public Class frmMainSplitWin
                         MsgBox("Abort Requested")
                         Exit For
                     End If
+                    noOfFiles += 1
                 Catch exp As System.Exception
                     ' The default button is No, so pressing Enter stops the remaining parts.
                     If MessageBox.Show("An error occurred" & vbCr & _
@@ -78,6 +79,8 @@ Public Class frmMainSplitWin
 
             End SyncLock
         Next
+        ' The original goes only when the box is unchecked and every part has been written.
+        If noOfFiles = rows.Count AndAlso Not cbPreserve.Checked Then System.IO.File.Delete(SelectedFile)
         Focus()
     End Sub
 
@@ -126,6 +129,8 @@ Public Class frmMainSplitWin
         rows.Add(New String() {getNextPartName(CStr(rows.Item(rows.Count - 1).Item(0))), "0", fileSize})
 
         currentRow = rows.Count - 1
+        ' InsWin_valuesAccepted writes to the current row, so the new row is made current.
+        dgFileOptions.CurrentRowIndex = currentRow
         InsWin = New InstructionWindow(dgFileOptions.Item(currentRow, 0).ToString, dgFileOptions.Item(currentRow, 1).ToString, dgFileOptions.Item(currentRow, 2).ToString, fileSize)
         InsWin.ShowDialog(Me)
     End Sub
@@ -246,6 +251,31 @@ Public Class frmMainSplitWin
         rows = tableJoin.Rows
         ' The length is stored as text; doJoinFiles converts it back to Long.
         rows.Add(New String() {SelectedFile, FileLen(SelectedFile).ToString})
+    End Sub
+
+    Private Sub btnMoveUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoveUp.Click
+        moveJoinRow(-1)
+    End Sub
+
+    Private Sub btnMoveDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoveDown.Click
+        moveJoinRow(1)
+    End Sub
+
+    ''' <summary>
+    ''' Moves the selected file of the join list by the given number of places and keeps it
+    ''' selected; at the top or the bottom nothing moves.
+    ''' </summary>
+    Private Sub moveJoinRow(ByVal places As Integer)
+        Dim rows As DataRowCollection = tableJoin.Rows
+        Dim currentRow As Integer = dgSaveTo.CurrentRowIndex
+        Dim newRow As Integer = currentRow + places
+        If currentRow < 0 OrElse currentRow >= rows.Count OrElse newRow < 0 OrElse newRow >= rows.Count Then Exit Sub
+        Dim values() As Object = rows(currentRow).ItemArray
+        rows.RemoveAt(currentRow)
+        Dim row As DataRow = tableJoin.NewRow()
+        row.ItemArray = values
+        rows.InsertAt(row, newRow)
+        dgSaveTo.CurrentRowIndex = newRow
     End Sub
 
     Private Sub btnSvDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSvDelete.Click
