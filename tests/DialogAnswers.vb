@@ -14,9 +14,12 @@ Friend Class DialogAnswers
     Private ReadOnly handled As New List(Of Form)
     Private WithEvents ticker As New Timer With {.Interval = 50}
     Public ReadOnly Said As New List(Of String)
+    ' Where answers are nested, the innermost answers alone.
+    Private Shared ReadOnly live As New List(Of DialogAnswers)
 
     Public Sub New(ByVal ParamArray answers() As Action(Of Form))
         Me.answers = New Queue(Of Action(Of Form))(answers)
+        live.Add(Me)
         ticker.Start()
     End Sub
 
@@ -41,6 +44,7 @@ Friend Class DialogAnswers
     End Function
 
     Private Sub ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles ticker.Tick
+        If live.Last() IsNot Me Then Exit Sub
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             ' A progress window is closed by the copy that shows it.
             If f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f) AndAlso Not TypeOf f Is ManageFiles.frmFileProgress Then
@@ -61,5 +65,6 @@ Friend Class DialogAnswers
 
     Public Sub Dispose() Implements IDisposable.Dispose
         ticker.Dispose()
+        live.Remove(Me)
     End Sub
 End Class
