@@ -32,6 +32,7 @@ Public Class PartsGridTests
             form.btnAdd.PerformClick()
             Assert.Equal({source & ".part2"}, openedOn)
             Assert.Equal({source & ".part1 0 100", source & ".part2 10 20"}, SplitRows(form).Cast(Of DataRow)().Select(AddressOf RowText))
+            Assert.True(form.Enabled)
         End Using
     End Sub
 
@@ -45,6 +46,7 @@ Public Class PartsGridTests
             form.btnModify.PerformClick()
             Assert.Equal({source & ".part2"}, openedOn)
             Assert.Equal({source & ".part1 0 100", source & ".part2 5 50"}, SplitRows(form).Cast(Of DataRow)().Select(AddressOf RowText))
+            Assert.True(form.Enabled)
         End Using
     End Sub
 

@@ -36,9 +36,11 @@ Partial Public Class InstructionWindow
         End Try
 
         ' Positions are sent in bytes, so 1.5 KB becomes 1536. The event is raised before Dispose,
-        ' so handlers run while the form still exists.
+        ' so handlers run while the form still exists. Closing first ends the modal dialog, so the
+        ' window that showed it is enabled again.
         RaiseEvent valuesAccepted(Me.tbFilename.Text, CLng(startpos * CurrType), CLng(endpos * CurrType))
 
+        Me.Close()
         Me.Dispose()
     End Sub
 

@@ -60,10 +60,9 @@ Partial Public Class frmFileProgress
         'frmFileProgress
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.ClientSize = New System.Drawing.Size(314, 104)
-        Me.ControlBox = False
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnAbort, Me.pbProgress, Me.lblFileName, Me.lblCopying})
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Name = "frmFileProgress"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

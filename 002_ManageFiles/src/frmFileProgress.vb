@@ -52,11 +52,24 @@ Partial Public Class frmFileProgress
         End If
     End Sub
 
+    ''' <summary>
+    ''' Set when the copy closes the window; a close by the user only asks the copy to stop.
+    ''' </summary>
+    Private closedByCopy As Boolean
+
     Public Shadows Sub Close()
         If InvokeRequired Then
             Invoke(New MethodInvoker(AddressOf Close))
         Else
+            closedByCopy = True
             MyBase.Close()
+        End If
+    End Sub
+
+    Private Sub frmFileProgress_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If Not closedByCopy Then
+            canContinue = False
+            e.Cancel = True
         End If
     End Sub
 

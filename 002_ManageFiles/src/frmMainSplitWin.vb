@@ -391,8 +391,9 @@ Public Class frmMainSplitWin
                         bw.Flush()
                         If Not saveProg.canContinue Then
                             MsgBox("Abort Requested")
-                            ' Leaves the file loop, so no later files are appended; the streams
-                            ' are closed below.
+                            ' Leaves the file loop, so no later files are appended; the file being
+                            ' read is closed here, the saved file below.
+                            fs.Close()
                             Exit For
                         End If
                     End While
