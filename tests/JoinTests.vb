@@ -33,7 +33,7 @@ Public Class JoinTests
         Dim output As String = IO.Path.Combine(IO.Path.GetDirectoryName(first), "joined.bin")
         Using form As frmMainSplitWin = ShowMainWindow()
             AddFiles(form, first, second)
-            Assert.Equal({first & " 25000", second & " 7"}, CType(form.dgSaveTo.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(AddressOf RowText))
+            Assert.Equal({first & " 25000", second & " 7"}, RowTexts(CType(form.dgSaveTo.DataSource, DataTable).Rows))
             form.fbSaveTo.filePath = output
             Dim expected = IO.File.ReadAllBytes(first).Concat(IO.File.ReadAllBytes(second))
             Using answers As New DialogAnswers(DialogAnswers.Press(DialogResult.Yes))

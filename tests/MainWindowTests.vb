@@ -32,8 +32,9 @@ Friend Module MainWindow
         Return CType(form.dgFileOptions.DataSource, DataTable).Rows
     End Function
 
-    Public Function RowText(ByVal row As DataRow) As String
-        Return String.Join(" ", row.ItemArray)
+    ''' <summary>Each row's cells, joined by spaces.</summary>
+    Public Function RowTexts(ByVal rows As DataRowCollection) As String()
+        Return rows.Cast(Of DataRow)().Select(Function(row) String.Join(" ", row.ItemArray)).ToArray()
     End Function
 End Module
 

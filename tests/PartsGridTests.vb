@@ -18,7 +18,7 @@ Public Class PartsGridTests
         Dim source As String = NewFile(10)
         Using form As frmMainSplitWin = ShowMainWindow(source)
             Assert.Equal("File Choosen:" & source & " Size 10 bytes", form.StatusBar1.Text)
-            Assert.Equal({source & ".part1 0 10"}, SplitRows(form).Cast(Of DataRow)().Select(AddressOf RowText))
+            Assert.Equal({source & ".part1 0 10"}, RowTexts(SplitRows(form)))
             Assert.True(form.gbOptions.Enabled)
             Assert.True(form.btnSplit.Enabled)
         End Using
@@ -31,7 +31,7 @@ Public Class PartsGridTests
         Using form As frmMainSplitWin = ShowMainWindow(source), answers As New DialogAnswers(DialogAnswers.Press(DialogResult.OK), EnterRange("10", "20", openedOn))
             form.btnAdd.PerformClick()
             Assert.Equal({source & ".part2"}, openedOn)
-            Assert.Equal({source & ".part1 0 100", source & ".part2 10 20"}, SplitRows(form).Cast(Of DataRow)().Select(AddressOf RowText))
+            Assert.Equal({source & ".part1 0 100", source & ".part2 10 20"}, RowTexts(SplitRows(form)))
             Assert.True(form.Enabled)
         End Using
     End Sub
@@ -45,7 +45,7 @@ Public Class PartsGridTests
             form.dgFileOptions.CurrentRowIndex = 1
             form.btnModify.PerformClick()
             Assert.Equal({source & ".part2"}, openedOn)
-            Assert.Equal({source & ".part1 0 100", source & ".part2 5 50"}, SplitRows(form).Cast(Of DataRow)().Select(AddressOf RowText))
+            Assert.Equal({source & ".part1 0 100", source & ".part2 5 50"}, RowTexts(SplitRows(form)))
             Assert.True(form.Enabled)
         End Using
     End Sub
@@ -59,7 +59,7 @@ Public Class PartsGridTests
             form.btnRemove.PerformClick()
             form.btnRemove.PerformClick()
             Assert.Equal({"There must at least be one row for a file"}, answers.Said)
-            Assert.Equal({source & ".part2 50 100"}, SplitRows(form).Cast(Of DataRow)().Select(AddressOf RowText))
+            Assert.Equal({source & ".part2 50 100"}, RowTexts(SplitRows(form)))
         End Using
     End Sub
 
@@ -74,10 +74,10 @@ Public Class PartsGridTests
             Assert.Equal(4, answers.Said.Count)
             Assert.Equal("Number of Parts must be more than 1", answers.Said(1))
             Dim ranges As String() = {source & ".part1 0 3", source & ".part2 3 6", source & ".part3 6 10"}
-            Assert.Equal(ranges, SplitRows(form).Cast(Of DataRow)().Select(AddressOf RowText))
+            Assert.Equal(ranges, RowTexts(SplitRows(form)))
             splitEqually.Invoke(form, {form.lnkSplitEqually, Nothing})
             Assert.Equal(5, answers.Said.Count)
-            Assert.Equal(ranges, SplitRows(form).Cast(Of DataRow)().Select(AddressOf RowText))
+            Assert.Equal(ranges, RowTexts(SplitRows(form)))
         End Using
     End Sub
 
