@@ -10,9 +10,10 @@ Public Class FileSpliter
     Private failure As System.Exception
 
     Public Sub New(ByVal sourceFile As String, ByVal partFileName As String, ByVal startPos As Long, ByVal endPos As Long)
-        If startPos < 0 OrElse endPos < startPos OrElse endPos > FileLen(sourceFile) Then
+        Dim sourceLength As Long = FileLen(sourceFile)
+        If startPos < 0 OrElse endPos < startPos OrElse endPos > sourceLength Then
             Throw New ArgumentOutOfRangeException("endPos", "Positions " & startPos & " to " & endPos & _
-                " do not lie within " & sourceFile & " (" & FileLen(sourceFile) & " bytes)")
+                " do not lie within " & sourceFile & " (" & sourceLength & " bytes)")
         End If
         Me.sourceFile = sourceFile
         Me.partFileName = partFileName
