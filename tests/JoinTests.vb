@@ -31,6 +31,10 @@ Public Class JoinTests
     Public Sub JoinWritesTheFilesInListOrderAndJoinsAgain()
         Dim first As String = NewFile(25000), second As String = NewFile(7)
         Dim output As String = IO.Path.Combine(IO.Path.GetDirectoryName(first), "joined.bin")
+        ' A read-only part is joined too. Root writes past the attribute, so the part is also made
+        ' immutable while the test runs.
+        IO.File.SetAttributes(second, IO.FileAttributes.ReadOnly)
+        Process.Start("chattr", "+i " & second).WaitForExit()
         Using form As frmMainSplitWin = ShowMainWindow()
             AddFiles(form, first, second)
             Assert.Equal({first & " 25000", second & " 7"}, RowTexts(CType(form.dgSaveTo.DataSource, DataTable).Rows))
@@ -45,6 +49,7 @@ Public Class JoinTests
                 Assert.Contains("Overwrite", answers.Said(0))
             End Using
         End Using
+        Process.Start("chattr", "-i " & second).WaitForExit()
     End Sub
 
     <Fact>

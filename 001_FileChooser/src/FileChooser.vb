@@ -10,6 +10,8 @@ Public Class FileChooser
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        ' Browse applies dgTitle, so it starts as the designer's title.
+        dgTitle = ofdChoosenFile.Title
 
     End Sub
 

@@ -95,8 +95,8 @@ Partial Public Class InstructionWindow
     End Function
 
     ''' <summary>
-    ''' Keeps only digits and dots. Signs, separators and exponent letters are dropped, so "-1,024"
-    ''' becomes "1024".
+    ''' Keeps only digits and the first dot. Signs, separators and exponent letters are dropped, so
+    ''' "-1,024" becomes "1024".
     ''' </summary>
     Private Function scoopNumbers(ByVal number As String) As String
         Dim i As Integer
@@ -108,6 +108,7 @@ Partial Public Class InstructionWindow
             If CStr(iArr(i)) = "." Or Char.IsDigit(iArr(i)) Then
                 If Not CStr(iArr(i)) = "." Or Not coppied Then
                     crtStr &= CStr(iArr(i))
+                    If CStr(iArr(i)) = "." Then coppied = True
                 End If
             End If
         Next

@@ -374,7 +374,7 @@ Public Class frmMainSplitWin
         For Each eachRow In rows
             SyncLock buffer
                 Try
-                    fs = New System.IO.FileStream(eachRow(0).ToString(), System.IO.FileMode.Open)
+                    fs = New System.IO.FileStream(eachRow(0).ToString(), System.IO.FileMode.Open, System.IO.FileAccess.Read)
                     ' Column 1 holds the byte length read by FileLen when the file was added, not
                     ' a position.
                     totalFileSize = CType(eachRow(1), Long)
@@ -405,6 +405,8 @@ Public Class frmMainSplitWin
                     bw.Flush()
                     lastChunk = Nothing
                 Catch exp As System.IO.IOException
+                    ' The file that failed is let go of, whether or not the join goes on.
+                    If Not fs Is Nothing Then fs.Close()
                     If MessageBox.Show(exp.Message & vbCr & _
                     "Continue with the next file ?", "Failure", _
                     MessageBoxButtons.YesNo, MessageBoxIcon.Error, MessageBoxDefaultButton.Button2) = DialogResult.No Then
