@@ -31,10 +31,10 @@ Public Class FileChooser
     End Property
 
     ''' <summary>
-    ''' Handles Resize despite its name. Keeps a 20-pixel gap beside the button, e.g. a 264-wide
-    ''' control with a 75-wide button gives a 169-wide box.
+    ''' Keeps a 20-pixel gap beside the button, e.g. a 264-wide control with a 75-wide button gives
+    ''' a 169-wide box.
     ''' </summary>
-    Private Sub UserControl1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub FileChooser_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         tbFilePath.Width = Me.Width - btnBrowse.Width - 20
     End Sub
     Public Property filePath() As String
@@ -93,7 +93,7 @@ Public Class FileChooser
         End Set
     End Property
 #End Region
-#Region "File cjaloser public properties"
+#Region "File chooser public properties"
     Public Property ButtonBgImage() As System.Drawing.Image
         Get
             Return btnBrowse.BackgroundImage
