@@ -45,11 +45,9 @@ Public Class frmMainSplitWin
     Private Sub btnSplit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSplit.Click
         SelectedFile = fileBrowser.filePath
 
-        Dim rows As DataRowCollection, row As DataRow, myTable As DataTable
-        Dim i As Integer, noOfFiles As Integer, currentRow As Integer
+        Dim rows As DataRowCollection
+        Dim i As Integer, noOfFiles As Integer
 
-        currentRow = dgFileOptions.CurrentRowIndex
-        myTable = dgFileOptions.DataSource
         rows = CType(dgFileOptions.DataSource, DataTable).Rows
         Dim lock As New Object
         Dim fileSplitter As FileSpliter
@@ -91,7 +89,7 @@ Public Class frmMainSplitWin
         fileSize = sizeStream.Length   'gives file size
         sizeStream.Close()
         StatusBar1.Text = "File Choosen:" & destFileName & " Size " & fileSize & " bytes"
-        Dim row As DataRow, rows As DataRowCollection
+        Dim rows As DataRowCollection
 
         'clear any old entries in the table
         tableSplit.Rows.Clear()
@@ -370,7 +368,6 @@ Public Class frmMainSplitWin
 
         Dim eachRow As DataRow, fs As System.IO.FileStream
         Dim totalFileSize, sizeSoFar As Long
-        Dim count As Integer = 0
         For Each eachRow In rows
             SyncLock buffer
                 Try
@@ -380,7 +377,7 @@ Public Class frmMainSplitWin
                     totalFileSize = CType(eachRow(1), Long)
                     sizeSoFar = 0
                     saveProg.TotalSize(totalFileSize)
-                    saveProg.setFileName(System.IO.Path.GetFileName(eachRow(count).ToString()))
+                    saveProg.setFileName(System.IO.Path.GetFileName(eachRow(0).ToString()))
                     ' Whole buffers are copied while at least 10K remains, then one exact-size
                     ' chunk takes the rest. For 25,000 bytes that is 10,240 + 10,240 + 4,520.
                     While totalFileSize - sizeSoFar >= buffer.Length
