@@ -1,4 +1,3 @@
-Imports System.Math
 Partial Public Class InstructionWindow
 
     Public Sub New(ByVal destFileName As String, ByVal startSize As String, ByVal endSize As String, ByVal EOF As Long)
@@ -105,10 +104,10 @@ Partial Public Class InstructionWindow
         Dim iArr() As Char
         iArr = number.ToCharArray()
         For i = 0 To iArr.Length - 1
-            If CStr(iArr(i)) = "." Or Char.IsDigit(iArr(i)) Then
-                If Not CStr(iArr(i)) = "." Or Not coppied Then
-                    crtStr &= CStr(iArr(i))
-                    If CStr(iArr(i)) = "." Then coppied = True
+            If iArr(i) = "."c Or Char.IsDigit(iArr(i)) Then
+                If Not iArr(i) = "."c Or Not coppied Then
+                    crtStr &= iArr(i)
+                    If iArr(i) = "."c Then coppied = True
                 End If
             End If
         Next
@@ -126,7 +125,7 @@ Partial Public Class InstructionWindow
             Return (number & ".00")
         End If
         number &= "00"
-        num = Integer.Parse(number.Substring(pos + 1, 2))
+        num = Integer.Parse(number.Substring(pos + 1, max))
         Dim retStr As String = number.Substring(0, pos)
         If CurrType <> BYTES_VAL Then retStr &= "." & num.ToString("00")
         Return retStr
