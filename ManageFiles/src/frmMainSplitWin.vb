@@ -82,13 +82,13 @@ Public Class frmMainSplitWin
         Focus()
     End Sub
 
-    Private Sub fileBrowser_FileChoosen(ByVal destFileName As String) Handles fileBrowser.FileChoosen
-        SelectedFile = destFileName
+    Private Sub fileBrowser_FileChoosen(ByVal fileName As String) Handles fileBrowser.FileChoosen
+        SelectedFile = fileName
         ' Opened read-only only to learn the length, then closed.
-        Dim sizeStream As New System.IO.FileStream(destFileName, IO.FileMode.Open, IO.FileAccess.Read)
+        Dim sizeStream As New System.IO.FileStream(fileName, IO.FileMode.Open, IO.FileAccess.Read)
         fileSize = sizeStream.Length   'gives file size
         sizeStream.Close()
-        StatusBar1.Text = "File Choosen:" & destFileName & " Size " & fileSize & " bytes"
+        StatusBar1.Text = "File Choosen:" & fileName & " Size " & fileSize & " bytes"
         Dim rows As DataRowCollection
 
         'clear any old entries in the table
